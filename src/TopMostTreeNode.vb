@@ -71,7 +71,7 @@ Public Class TopMostTreeNode
 
 #Region "TOP MOST ID"
     '**************************************************************
-    <DefaultValue(0)> _
+    <DefaultValue(-1)> _
     <NotifyParentProperty(True)> _
     <RefreshPropertiesAttribute(RefreshProperties.All)> _
     <Description("The ID that is used for the top most node.")> _
