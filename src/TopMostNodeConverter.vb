@@ -83,13 +83,13 @@ Public Class TopMostNodeConverter
         Dim inputString As String 'Input string as a string
 
         'If no string or empty string was provided, then return an empty node
-        If String.IsNullOrEmpty(CStr(value)) Then
+        If value Is Nothing OrElse String.Empty.Equals(value) Then
             ' Nothing or "" gives a default node with text "" and ID -1, the unused state.
             Return nodeObject
         End If
 
         'If empty string (empty node) was selected, then return an empty node
-        If CStr(value) = EmptyItemString Then
+        If TypeOf value Is String AndAlso CStr(value) = EmptyItemString Then
             ' Without this check, the prompt "<text>,<ID>" would pass the comma test and then
             ' fail in CInt on "<ID>".
             Return nodeObject
