@@ -133,20 +133,19 @@ Public Class TopMostNodeConverter
     '*******************************************************************************************************************************************************************
     Public Overrides Function ConvertTo(ByVal context As ITypeDescriptorContext, ByVal culture As CultureInfo, ByVal value As Object, ByVal destinationType As Type) As Object
         '*******************************************************************************************************************************************************************
-        Dim compFilter As TopMostTreeNode  'The object to be converted
+        Dim nodeObject As TopMostTreeNode  'The object to be converted
         ' For any destination other than String, this stays Nothing.
         Dim outputObject As Object = Nothing   'The string with the output value)
 
-        Dim newType As Type = destinationType   'Destination object type (shortcut)
-        compFilter = CType(value, TopMostTreeNode)  'Set component filter object from input value
-        If newType Is GetType(String) Then
+        nodeObject = CType(value, TopMostTreeNode)  'Set node object from input value
+        If destinationType Is GetType(String) Then
             ' Blank or whitespace text together with a negative ID is the unused state. With
             ' the defaults ("" and -1) this shows "(Not Used)".
-            If compFilter.TopMostText.Trim.Length = 0 AndAlso compFilter.TopMostID < 0 Then
+            If nodeObject.TopMostText.Trim.Length = 0 AndAlso nodeObject.TopMostID < 0 Then
                 outputObject = "(Not Used)"
             Else
                 ' The designer's text "Test" with the default ID gives "Test, -1".
-                outputObject = compFilter.TopMostText.Trim & ", " & compFilter.TopMostID.ToString
+                outputObject = nodeObject.TopMostText.Trim & ", " & nodeObject.TopMostID.ToString
             End If
         End If
         Return outputObject
