@@ -1,6 +1,6 @@
 Public Class Form1Tests
 
-    ' Job 1: the main form, created as StrataFrameApplication creates it from its registered type.
+    ' The main form, created as StrataFrameApplication creates it from its registered type.
     <Fact>
     Public Sub Form1HoldsTheTreeViewWithTheDesignerTopMostNode()
         Using form = CType(Activator.CreateInstance(GetType(Form1)), Form)

@@ -1,4 +1,4 @@
-' Jobs 2 to 5, reached through TypeDescriptor as the property grid and the designer reach them.
+' Reached through TypeDescriptor, as the property grid and the designer reach them.
 Public Class TopMostNodeTests
 
     Private Shared ReadOnly Converter As TypeConverter = TypeDescriptor.GetConverter(GetType(TopMostTreeNode))
